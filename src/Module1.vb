@@ -58,7 +58,7 @@ Module Module1
                     .Height = lpRect.Bottom - lpRect.Top
                     .PictureBox1.Top = 0
                     .PictureBox1.Left = 0
-                    .PictureBox1.Image = Image.FromFile("D:\Data\Visual_Basic\Application\ScreenSaver\ASroma03\Screen_ASroma03\roma_logo02.gif")
+                    .PictureBox1.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "roma_logo02.gif"))
                 End With
 
                 ' WS_CHILD is added before SetParent so the form is embedded in the preview host
@@ -71,7 +71,7 @@ Module Module1
                 MsgBox("設定は特にありません", MsgBoxStyle.OkOnly)
             Case "/s"
                 Dim fr As New Form1
-                fr.PictureBox1.Image = Image.FromFile("D:\Data\Visual_Basic\Application\ScreenSaver\ASroma03\Screen_ASroma03\roma_logo02.gif")
+                fr.PictureBox1.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "roma_logo02.gif"))
                 Application.Run(fr)
         End Select
     End Sub
