@@ -51,7 +51,7 @@ Module Module1
                 Dim lpRect As TRect
                 RetInt = GetWindowRect(hWnd, lpRect)
                 With fr
-                    .Left = 10
+                    .Left = 0
                     .Top = 0
                     ' Fills the host window. A rect from 10,20 to 162,132 gives 152 by 112.
                     .Width = lpRect.Right - lpRect.Left
