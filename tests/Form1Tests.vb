@@ -21,6 +21,9 @@ Public Class Form1Tests
             Assert.InRange(CInt(fr.PictureBox1.Tag), 1, 4)
             Assert.True(fr.TopMost)
         End Using
+        ' Sends the window's removal to the X server, so that no window of this title is left for
+        ' the tests that look for the started program's.
+        Application.DoEvents()
     End Sub
 
     <Fact>
