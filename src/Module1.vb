@@ -19,7 +19,7 @@ Module Module1
 
     <STAThread()> _
     Public Sub main()
-        Dim strpath As String
+        Dim switch As String
         Dim RetInt As Integer
 
         Dim appName As String = System.Diagnostics.Process. _
@@ -37,13 +37,13 @@ Module Module1
         If UBound(args) > 0 Then
             ' Only the first two characters are compared, lowercased, so "/P" and "/c:1234" style
             ' switches also match.
-            strpath = LCase(Microsoft.VisualBasic.Left(args(1), 2))
+            switch = LCase(Microsoft.VisualBasic.Left(args(1), 2))
         Else
             ' With no argument the saver runs full screen.
-            strpath = "/s"
+            switch = "/s"
         End If
 
-        Select Case strpath
+        Select Case switch
             Case "/p"
                 Dim fr As New Form2
                 ' The preview host's window handle follows "/p" as the next argument.
