@@ -20,7 +20,6 @@ Module Module1
     <STAThread()> _
     Public Sub main()
         Dim switch As String
-        Dim RetInt As Integer
 
         Dim appName As String = System.Diagnostics.Process. _
        GetCurrentProcess.ProcessName
@@ -49,7 +48,7 @@ Module Module1
                 ' The preview host's window handle follows "/p" as the next argument.
                 Dim hWnd As Integer = Microsoft.VisualBasic.Val(args(2))
                 Dim lpRect As TRect
-                RetInt = GetWindowRect(hWnd, lpRect)
+                GetWindowRect(hWnd, lpRect)
                 With fr
                     .Left = 0
                     .Top = 0
@@ -64,8 +63,8 @@ Module Module1
                 ' WS_CHILD is added before SetParent so the form is embedded in the preview host
                 ' rather than floating over it.
                 Dim tmpStyle As Integer = GetWindowLong(fr.Handle.ToInt32, GWL_STYLE)
-                RetInt = SetWindowLong(fr.Handle.ToInt32, GWL_STYLE, (tmpStyle Or WS_CHILD))
-                RetInt = SetParent(fr.Handle.ToInt32, hWnd)
+                SetWindowLong(fr.Handle.ToInt32, GWL_STYLE, (tmpStyle Or WS_CHILD))
+                SetParent(fr.Handle.ToInt32, hWnd)
                 Application.Run(fr)
             Case "/c"
                 MsgBox("設定は特にありません", MsgBoxStyle.OkOnly)
