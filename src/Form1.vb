@@ -19,15 +19,11 @@ Public Class Form1
     Dim initialpoint As Point = MousePosition
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim p, m
-
         Randomize()
-        p = Me.Height
-        m = Me.Width
         ' Rnd returns a value in [0, 1), so the start position falls anywhere from 0 to one pixel
         ' short of the form's size.
-        PictureBox1.Top = Int(p * Rnd())
-        PictureBox1.Left = Int(m * Rnd())
+        PictureBox1.Top = Int(Me.Height * Rnd())
+        PictureBox1.Left = Int(Me.Width * Rnd())
         ' Tag holds the direction: 1 up-left, 2 up-right, 3 down-left, 4 down-right. This
         ' expression yields 1 to 4.
         PictureBox1.Tag = Int(4 * Rnd()) + 1
